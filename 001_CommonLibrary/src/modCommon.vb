@@ -514,6 +514,25 @@ Public Class modCommon
         End Try
     End Function
 
+    Public Shared Function SHA1CalcFile(sPath As String) As String
+        Dim shaCrypto As SHA1CryptoServiceProvider = New SHA1CryptoServiceProvider()
+        Dim aHash() As Byte = New Byte() {}
+        Dim fStream As Stream
+        Try
+            fStream = New FileStream(sPath, FileMode.Open, FileAccess.Read)
+            aHash = shaCrypto.ComputeHash(fStream)
+            fStream.Close()
+            fStream = Nothing
+            shaCrypto = Nothing
+            ' Lowercase hex, as MD5HashFile. Returns "" on any failure.
+            Return BytesToString(aHash).ToLower
+        Catch ex As Exception
+            fStream = Nothing
+            shaCrypto = Nothing
+            Return ""
+        End Try
+    End Function
+
     Public Shared Function BytesToString(aSource As Byte()) As String
         Try
             Dim i As Integer

@@ -417,6 +417,37 @@ Public Class hashDigest
         End Try
     End Function
     '*********************************************************************************************
+    Private Function fnGetFields(ByVal strLine As String, ByVal strDelimiter As String, ByVal strQualifier As String, _
+                                 ByVal blnRemoveQualifier As Boolean) As String()
+        ' Splits strLine on each strDelimiter that stands outside a pair of strQualifier. With
+        ' blnRemoveQualifier the qualifiers are dropped from the fields. An empty qualifier
+        ' splits on every delimiter: "BETWEEN 100 AND 5000" gives four fields.
+        Try
+            Dim lstFields As New List(Of String)
+            Dim strField As New Text.StringBuilder("")
+            Dim blnQuoted As Boolean = False
+            Dim idx As Integer = 0
+            Do While idx < strLine.Length
+                If strQualifier.Length > 0 AndAlso String.CompareOrdinal(strLine, idx, strQualifier, 0, strQualifier.Length) = 0 Then
+                    blnQuoted = Not blnQuoted
+                    If Not blnRemoveQualifier Then strField.Append(strQualifier)
+                    idx += strQualifier.Length
+                ElseIf Not blnQuoted AndAlso String.CompareOrdinal(strLine, idx, strDelimiter, 0, strDelimiter.Length) = 0 Then
+                    lstFields.Add(strField.ToString)
+                    strField.Length = 0
+                    idx += strDelimiter.Length
+                Else
+                    strField.Append(strLine(idx))
+                    idx += 1
+                End If
+            Loop
+            lstFields.Add(strField.ToString)
+            Return lstFields.ToArray
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Function
+    '*********************************************************************************************
     Private Sub frmHashDigest_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' Runs on every activation. The fade-in and StartApp run only until bFormInitialized
         ' is set. If StartApp throws, the Catch only restores the visuals, and the next
@@ -445,6 +476,7 @@ Public Class hashDigest
                 ' On a new install, the registration dialog opens right after the first
                 ' start-up. This relies on StartApp having set oLicense.
                 If oLicense.NewInstall Then mnuRegister_Click(mnuRegister, New System.EventArgs)
+                If iLicenseLevel = clsCDWLicense.eLicenseLevel.DEMO Then frmLicenseWarning.ShowDialog()
             End If
         Catch ex As Exception
             Me.Opacity = 1
@@ -526,8 +558,8 @@ Public Class hashDigest
                       "." & My.Application.Info.Version.Revision.ToString & ")"
 
             sAppPath = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
-            If Not RegKeyExists(RegistryHive.LocalMachine, sRegPath, bOS64) Then
-                If Not RegKeyCreate(RegistryHive.LocalMachine, sRegPath, bOS64) Then
+            If Not RegKeyExists(prREG_LOCAL_MACHINE, sRegPath, bOS64) Then
+                If Not RegKeyCreate(prREG_LOCAL_MACHINE, sRegPath, bOS64) Then
                     ' A failed key creation is only reported. Start-up continues and the
                     ' license object is still created.
                     sbarExMsg.Text = "Root Key creation failure (47)"
@@ -546,7 +578,7 @@ Public Class hashDigest
         End Try
     End Sub
     '*********************************************************************************************
-    Private Sub mnuClearAll_Click(sender As System.Object, e As System.EventArgs) Handles mnuClearAllContext.Click
+    Private Sub mnuClearAll_Click(sender As System.Object, e As System.EventArgs) Handles mnuClearAllContext.Click, mnuClearAll.Click
         ' Each SetItemChecked raises lstFiles_ItemCheck, which also updates the count label
         ' and the process mode.
         For idx As Integer = 0 To lstFiles.Items.Count - 1                                  'Uncheck the files 
@@ -689,7 +721,7 @@ Public Class hashDigest
                 ' MD5 and SHA1 boxes say. Otherwise an unchecked digest gets "n/a", so every
                 ' row keeps four columns.
                 If iLicenseLevel <> clsCDWLicense.eLicenseLevel.DEMO Then
-                    If chkMD5.Checked Then lv.SubItems.Add(MD5CalcFile(curFile.FullName)) Else lv.SubItems.Add("n/a")
+                    If chkMD5.Checked Then lv.SubItems.Add(MD5HashFile(curFile.FullName)) Else lv.SubItems.Add("n/a")
                     If chkSHA1.Checked Then lv.SubItems.Add(SHA1CalcFile(curFile.FullName)) Else lv.SubItems.Add("n/a")
                 Else
                     'Return fake hashes
@@ -765,7 +797,7 @@ Public Class hashDigest
                 ' Same demo rule as in ProcessSelection, but with differently formatted
                 ' placeholder strings.
                 If iLicenseLevel <> clsCDWLicense.eLicenseLevel.DEMO Then
-                    If chkMD5.Checked Then lv.SubItems.Add(MD5CalcFile(curFile.FullName)) Else lv.SubItems.Add("n/a")
+                    If chkMD5.Checked Then lv.SubItems.Add(MD5HashFile(curFile.FullName)) Else lv.SubItems.Add("n/a")
                     If chkSHA1.Checked Then lv.SubItems.Add(SHA1CalcFile(curFile.FullName)) Else lv.SubItems.Add("n/a")
                 Else
                     lv.SubItems.Add("d41d8cd98f00b204e9800998ecf8427eDEMO")
@@ -934,8 +966,8 @@ Public Class hashDigest
         oAbout = New fAbout
         ' The serial number and key are read from the registry here, not from sSerialNumber
         ' and sLicenseKey.
-        oAbout.sSerial = "Serial Number: " & RegValueRead(RegistryHive.LocalMachine, sRegPath, "Serial Number", a64)
-        oAbout.sKey = "License Key: " & RegValueRead(RegistryHive.LocalMachine, sRegPath, "License Key", a64)
+        oAbout.sSerial = "Serial Number: " & RegValueRead(prREG_LOCAL_MACHINE, sRegPath, "Serial Number", a64)
+        oAbout.sKey = "License Key: " & RegValueRead(prREG_LOCAL_MACHINE, sRegPath, "License Key", a64)
         oAbout.sLevel = "License Level: " & oLicense.LicenseLevelLabel
         ' Days left is shown only for trial and ongoing demo licenses.
         If oLicense.LicenseType = clsCDWLicense.eLicenseLevel.TRIAL Or _
@@ -998,20 +1030,20 @@ Public Class hashDigest
             '------------------------------------------------------------------------------------------------------------------------
             curFile = New System.IO.FileInfo(dlgSaveCSV.FileName)
             ' The dialog's own overwrite prompt is off in the designer, so the existing-file
-            ' question is asked here. Yes and No both call fnSaveFile, and its last argument
-            ' is True only for Yes.
+            ' question is asked here. Yes and No both call WriteTextFile, and its overwrite
+            ' argument is True only for Yes.
             If curFile.Exists Then
                 intResult = MsgBox("File already exists, do you want to overwrite the existing file?", _
                   MsgBoxStyle.YesNoCancel, "SAVE RESULTS AS CSV - FILE EXISTS")
                 If intResult = MsgBoxResult.Cancel Then
                     Throw New ApplicationException("Save results canelled by user.")
                 ElseIf intResult = MsgBoxResult.Yes Or intResult = MsgBoxResult.No Then
-                    strFilePath = fnSaveFile(strResults, curFile.DirectoryName, System.IO.Path.GetFileNameWithoutExtension(curFile.FullName), curFile.Extension, intResult = MsgBoxResult.Yes)
+                    strFilePath = WriteTextFile(curFile.FullName, strResults, intResult = MsgBoxResult.Yes)
                 Else
                     Throw New ApplicationException("Save results failed.")
                 End If
             Else
-                strFilePath = fnSaveFile(strResults, curFile.DirectoryName, System.IO.Path.GetFileNameWithoutExtension(curFile.FullName), curFile.Extension, False)
+                strFilePath = WriteTextFile(curFile.FullName, strResults, False)
             End If
             '------------------------------------------------------------------------------------------------------------------------
             If Not strFilePath = curFile.FullName Then MsgBox("Results saved as: " & strFilePath)
@@ -1224,7 +1256,7 @@ Public Class hashDigest
         End Try
     End Sub
     '*********************************************************************************************************************
-    Private Sub cmdSearch_Click(sender As System.Object, e As System.EventArgs) Handles cmdTSaveResults.Click
+    Private Sub cmdSearch_Click(sender As System.Object, e As System.EventArgs) Handles cmdTSaveResults.Click, cmdSaveResults.Click
         SaveResults()
     End Sub
     '*********************************************************************************************************************
