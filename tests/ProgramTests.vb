@@ -6,28 +6,285 @@ Imports File_Hash_Digest
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' The program's jobs (../shared/JOBS.md, A1 to A14), driven through the main form.
+''' The program's jobs (../shared/JOBS.md, A1 to A14), driven through the main form as a user
+''' drives it, in name order: one form, started once behind the licence check, serves them all
+''' and A13 closes it. Where a job needs a level above DEMO, the test sets the form's level itself.
 ''' </summary>
+<TestCaseOrderer("Tests.clsByName", "hashDigest.Tests")>
 Public Class ProgramTests
-    Implements IDisposable
+    Implements IDisposable, IClassFixture(Of clsFormDriver)
+    ''' <summary>A root folder: a.txt ("abc", 3 bytes), b.dat (100 bytes), sub/c.txt (1000 bytes).</summary>
+    Private ReadOnly sRoot As String = Path.Combine(Path.GetTempPath(), "hdtest_" & Guid.NewGuid.ToString("N"))
+    Private oDrv As clsFormDriver
+    Private oForm As hashDigest
 
-    Private ReadOnly bKeyExisted As Boolean = RegKeyExists()
-
-    Private Shared Function RegKeyExists() As Boolean
-        Return modCommon.RegKeyExists(modCommon.prREG_LOCAL_MACHINE, hashDigest.sRegPath, Environment.Is64BitOperatingSystem)
-    End Function
+    Public Sub New(oDriver As clsFormDriver)
+        oDrv = oDriver
+        oForm = oDrv.oForm
+        Directory.CreateDirectory(Path.Combine(sRoot, "sub"))
+        File.WriteAllText(Path.Combine(sRoot, "a.txt"), "abc")
+        File.WriteAllBytes(Path.Combine(sRoot, "b.dat"), New Byte(99) {})
+        File.WriteAllBytes(Path.Combine(sRoot, "sub", "c.txt"), New Byte(999) {})
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Not bKeyExisted Then Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\\Custom BrideLor", False)
+        Directory.Delete(sRoot, True)
+        clsFormDriver.fnOnUI(Sub()
+            If oForm.IsDisposed Then Exit Sub
+            oForm.iLicenseLevel = clsCDWLicense.eLicenseLevel.DEMO
+            oDrv.fnClick(oForm.mnuStartOver)
+            oDrv.cAnswers.Clear()
+        End Sub)
+    End Sub
+
+    ''' <summary>Loads the list from sRoot through the toolbar's Refresh List.</summary>
+    Private Sub fnRefresh(Optional sMask As String = "*.*", Optional sSize As String = "")
+        oForm.txtDirRoot.Text = sRoot
+        oForm.txtFileNameFilter.Text = sMask
+        oForm.txtFileSizeFilter.Text = sSize
+        oDrv.fnClick(oForm.cmdTRefresh)
+    End Sub
+
+    Private Function fnListed() As List(Of String)
+        Return oForm.lstFiles.Items.Cast(Of clsFileNamePathPair).Select(Function(p) p.strPath.Substring(sRoot.Length + 1)).OrderBy(Function(s) s).ToList
+    End Function
+
+    Private Function fnResults() As List(Of String())
+        Return oForm.lstResults.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray).ToList
+    End Function
+
+    <Fact>
+    Public Sub A01_A14_StartCreatesKeyAsksRegistrationAndWarnsAtDemo()
+        clsFormDriver.fnOnUI(Sub()
+            Assert.True(clsFormDriver.fnKeyExists())
+            Assert.Equal(CInt(clsCDWLicense.eLicenseLevel.DEMO), oForm.iLicenseLevel)
+            Assert.Equal(1.0, oForm.Opacity)
+            Assert.Equal(2, oDrv.cSeen.Count)
+            Assert.StartsWith("MessageBoxForm|REGISTRATION|", oDrv.cSeen(0))
+            ' The warning screen shows its text and logo, and the driver's click closed it.
+            Assert.StartsWith("frmLicenseWarning|", oDrv.cSeen(1))
+            Assert.Contains("DEMO", oDrv.cSeen(1))
+            Assert.Contains("[image]", oDrv.cSeen(1))
+            Assert.False(Application.OpenForms.Cast(Of Form).Any(Function(f) TypeOf f Is frmLicenseWarning))
+        End Sub)
     End Sub
 
     <Fact>
-    Public Sub A1_StartCreatesKeyAndLoadsDemoLicence()
-        Using oDrv As New clsFormDriver
-            Assert.True(RegKeyExists())
-            Assert.Equal(CInt(clsCDWLicense.eLicenseLevel.DEMO), oDrv.oForm.iLicenseLevel)
-            Assert.Equal(1.0, oDrv.oForm.Opacity)
-            Assert.Contains(oDrv.cSeen, Function(s) s.Contains("|REGISTRATION|"))
-        End Using
+    Public Sub A02_SelectRootLoadsMatchingFiles()
+        clsFormDriver.fnOnUI(Sub()
+            oForm.txtDirRoot.Text = sRoot
+            oForm.txtFileNameFilter.Text = "*.txt"
+            oForm.txtFileSizeFilter.Text = "> 5"
+            oDrv.fnClick(oForm.cmdTSelectFolder)
+            Assert.Equal({"sub" & Path.DirectorySeparatorChar & "c.txt"}, fnListed())
+            Assert.Equal("FILE COUNT:  1", oForm.lblFileCount.Text)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A02_BadSizeFilterIsReported()
+        clsFormDriver.fnOnUI(Sub()
+            oForm.txtDirRoot.Text = sRoot
+            oForm.txtFileSizeFilter.Text = "about 5"
+            oDrv.fnClick(oForm.cmdBrowseFolder)
+            Assert.Equal("Invalid File Size Filter Format.", oForm.sbarExMsg.Text)
+            Assert.StartsWith("MessageBoxForm|FOLDER SCAN ERROR|", Assert.Single(oDrv.cSeen))
+            Assert.Empty(oForm.lstFiles.Items)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A02_StopCancelsTheLoad()
+        clsFormDriver.fnOnUI(Sub()
+            ' STOP is clicked as the list starts to fill.
+            Dim oStop As EventHandler = Sub() If oForm.sbarStatus.Text = "Loading File List ..." Then oForm.cmdTStopLoad.PerformClick()
+            AddHandler oForm.sbarStatus.TextChanged, oStop
+            oForm.txtDirRoot.Text = sRoot
+            oDrv.fnClick(oForm.cmdTSelectFolder)
+            RemoveHandler oForm.sbarStatus.TextChanged, oStop
+            Assert.Contains("File list load canceled by user.", oForm.sbarExMsg.Text)
+            Assert.Equal(1, oForm.lstFiles.Items.Count)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A03_RefreshReloadsFromTheRootInTheBox()
+        clsFormDriver.fnOnUI(Sub()
+            fnRefresh(sSize:="< 500")
+            Assert.Equal({"a.txt", "b.dat"}, fnListed())
+            Assert.Equal("FILE COUNT:  2", oForm.lblFileCount.Text)
+            Assert.Empty(oDrv.cSeen)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A04_ChecksSelectAllAndClearAll()
+        clsFormDriver.fnOnUI(Sub()
+            fnRefresh()
+            oForm.lstFiles.SetItemChecked(1, True)
+            Assert.Equal(1, oForm.mnuTSelectOption.SelectedIndex)
+            oDrv.fnClick(oForm.mnuSelectAll)
+            Assert.Equal(3, oForm.lstFiles.CheckedItems.Count)
+            Assert.Equal("SELECTED FILE COUNT: 3", oForm.lblSelectedCount.Text)
+            oDrv.fnClick(oForm.mnuClearAll)
+            Assert.Equal(0, oForm.lstFiles.CheckedItems.Count)
+            Assert.Equal("SELECTED FILE COUNT:  0", oForm.lblSelectedCount.Text)
+            oDrv.fnClick(oForm.mnuSelectAllContext)
+            oDrv.fnClick(oForm.mnuClearAllContext)
+            Assert.Equal(0, oForm.lstFiles.CheckedItems.Count)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A05_CalculateGivesSizeAndDigests()
+        clsFormDriver.fnOnUI(Sub()
+            oForm.iLicenseLevel = clsCDWLicense.eLicenseLevel.PRO_ONGOING
+            fnRefresh("a.txt")
+            oDrv.fnClick(oForm.cmdTCalculate)
+            Assert.Equal({Path.Combine(sRoot, "a.txt"), "3", "900150983cd24fb0d6963f7d28e17f72", "a9993e364706816aba3e25717850c26c9cd0d89d"}, Assert.Single(fnResults()))
+            Assert.Equal(0, oForm.mnuTSelectOption.SelectedIndex)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A06_PanelCalculatesCheckedFilesOnly()
+        clsFormDriver.fnOnUI(Sub()
+            oForm.iLicenseLevel = clsCDWLicense.eLicenseLevel.TRIAL
+            fnRefresh()
+            oForm.lstFiles.SetItemChecked(0, True)
+            oDrv.fnClick(oForm.cmdCalcHash)
+            Dim aRow() As String = Assert.Single(fnResults())
+            Assert.Equal({Path.Combine(sRoot, "sub", "c.txt"), "1000", "ede3d3b685b4e137ba4cb2521329a75e"}, aRow.Take(3))
+            Assert.Equal("Finished", oForm.sbarStatus.Text)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A07_ColumnClicksSortUpDownThenStop()
+        clsFormDriver.fnOnUI(Sub()
+            For Each sSize As String In {"10", "9", "100"}
+                oForm.lstResults.Items.Add(New ListViewItem({"p" & sSize, sSize, "m", "s"}))
+            Next
+            Dim fnSizes As Func(Of String) = Function() String.Join(",", fnResults().Select(Function(r) r(1)))
+            oDrv.fnRaise(oForm.lstResults, "OnColumnClick", New ColumnClickEventArgs(1))
+            Assert.Equal("9,10,100", fnSizes())
+            Assert.Contains("Sort Order: Ascending", oForm.ToolTip1.GetToolTip(oForm.lstResults))
+            oDrv.fnRaise(oForm.lstResults, "OnColumnClick", New ColumnClickEventArgs(1))
+            Assert.Equal("100,10,9", fnSizes())
+            Assert.Contains("Sort Order: Descending", oForm.ToolTip1.GetToolTip(oForm.lstResults))
+            oDrv.fnRaise(oForm.lstResults, "OnColumnClick", New ColumnClickEventArgs(1))
+            Assert.Equal("", oForm.ToolTip1.GetToolTip(oForm.lstResults))
+            Assert.Equal("SIZE", oForm.lstResults.Columns(1).Text)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A08_SaveWritesCsvAndAnswersAnExistingFile()
+        clsFormDriver.fnOnUI(Sub()
+            oForm.iLicenseLevel = clsCDWLicense.eLicenseLevel.PRO_ONGOING
+            oForm.lstResults.Items.Add(New ListViewItem({"C:\x.txt", "3", "m", "s"}))
+            Dim sCsv As String = Path.Combine(sRoot, "out.csv")
+            oForm.dlgSaveCSV.FileName = sCsv
+            oDrv.fnClick(oForm.cmdTSaveResults)
+            Assert.Equal("Path,Size,MD5,SHA1" & vbCrLf & "C:\x.txt,3,m,s", File.ReadAllText(sCsv))
+            ' No: the next suffixed name is written, and the user is told.
+            oDrv.cAnswers.Enqueue(DialogResult.OK)
+            oDrv.cAnswers.Enqueue(DialogResult.No)
+            oDrv.fnClick(oForm.cmdSaveResults)
+            Assert.True(File.Exists(Path.Combine(sRoot, "out1.csv")))
+            Assert.Equal(3, oDrv.cSeen.Count)
+            ' Yes overwrites; Cancel writes nothing.
+            File.WriteAllText(sCsv, "old")
+            oDrv.cAnswers.Enqueue(DialogResult.OK)
+            oDrv.cAnswers.Enqueue(DialogResult.Yes)
+            oDrv.fnClick(oForm.cmdTSaveResults)
+            Assert.StartsWith("Path,Size", File.ReadAllText(sCsv))
+            oDrv.cAnswers.Enqueue(DialogResult.OK)
+            oDrv.cAnswers.Enqueue(DialogResult.Cancel)
+            oDrv.fnClick(oForm.cmdTSaveResults)
+            Assert.Equal("Save results canelled by user.", oForm.sbarStatus.Text)
+            Assert.False(File.Exists(Path.Combine(sRoot, "out2.csv")))
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A08_SaveIsRefusedAtDemoLevel()
+        clsFormDriver.fnOnUI(Sub()
+            oForm.lstResults.Items.Add(New ListViewItem({"x", "3", "m", "s"}))
+            oForm.dlgSaveCSV.FileName = Path.Combine(sRoot, "out.csv")
+            oDrv.fnClick(oForm.cmdTSaveResults)
+            Assert.StartsWith("MessageBoxForm|LICENSE LEVEL VALIDATION - FAILURE|", Assert.Single(oDrv.cSeen))
+            Assert.Equal("To request PRO+ license key use Registration menu", oForm.sbarStatus.Text)
+            Assert.False(File.Exists(Path.Combine(sRoot, "out.csv")))
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A09_AboutShowsRegistryValuesAndLevel()
+        clsFormDriver.fnOnUI(Sub()
+            Dim b64 As Boolean = Environment.Is64BitOperatingSystem
+            Assert.True(modCommon.RegValueWrite(modCommon.prREG_LOCAL_MACHINE, hashDigest.sRegPath, "Serial Number", "S-42", b64))
+            Assert.True(modCommon.RegValueWrite(modCommon.prREG_LOCAL_MACHINE, hashDigest.sRegPath, "License Key", "K-7", b64))
+            oDrv.fnClick(oForm.mnuAbout)
+            Dim sAbout As String = Assert.Single(oDrv.cSeen)
+            Assert.StartsWith("fAbout|", sAbout)
+            For Each sText As String In {"Version 1.0.0.0", "hashDigest by Custom BrideLor Inc.", "Serial Number: S-42", "License Key: K-7", "License Level: DEMO", "MD5/SHA1 hash generator"}
+                Assert.Contains(sText, sAbout)
+            Next
+            Using oKey As RegistryKey = Registry.LocalMachine.OpenSubKey(hashDigest.sRegPath, True)
+                oKey.DeleteValue("Serial Number")
+                oKey.DeleteValue("License Key")
+            End Using
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A10_RegisterIsRefusedAndTheLicenceReloaded()
+        clsFormDriver.fnOnUI(Sub()
+            Dim oBefore As clsCDWLicense = oForm.oLicense
+            oDrv.fnClick(oForm.mnuRegister)
+            Assert.StartsWith("MessageBoxForm|REGISTRATION|", Assert.Single(oDrv.cSeen))
+            Assert.NotSame(oBefore, oForm.oLicense)
+            Assert.True(oForm.oLicense.NewInstall)
+            Assert.Equal(CInt(clsCDWLicense.eLicenseLevel.DEMO), oForm.iLicenseLevel)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A11_StartOverResetsFolderListsAndOptions()
+        clsFormDriver.fnOnUI(Sub()
+            fnRefresh()
+            oForm.lstResults.Items.Add(New ListViewItem({"x", "3", "m", "s"}))
+            oForm.chkMD5.Checked = False
+            oForm.chkIncludeSubs.Checked = False
+            oDrv.fnClick(oForm.mnuStartOver)
+            Assert.Equal("", oForm.txtDirRoot.Text)
+            Assert.Empty(oForm.lstFiles.Items)
+            Assert.Empty(oForm.lstResults.Items)
+            Assert.True(oForm.chkMD5.Checked AndAlso oForm.mnuGenMD5.Checked AndAlso oForm.chkIncludeSubs.Checked)
+            Assert.Equal(-1, oForm.mnuTSelectOption.SelectedIndex)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A12_DigestMenuAndCheckBoxStayInStep()
+        clsFormDriver.fnOnUI(Sub()
+            oDrv.fnClick(oForm.mnuGenMD5)
+            Assert.False(oForm.chkMD5.Checked)
+            oForm.chkSHA1.Checked = False
+            Assert.False(oForm.mnuGenSHA1.Checked)
+            oForm.iLicenseLevel = clsCDWLicense.eLicenseLevel.PRO_ONGOING
+            fnRefresh("a.txt")
+            oDrv.fnClick(oForm.cmdTCalculate)
+            Assert.Equal({"n/a", "n/a"}, Assert.Single(fnResults()).Skip(2))
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A13_ExitClosesTheWindow()
+        clsFormDriver.fnOnUI(Sub()
+            oDrv.fnClick(oForm.mnuExit)
+            Assert.True(oForm.IsDisposed)
+        End Sub)
     End Sub
 End Class
