@@ -108,6 +108,34 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
+    Public Sub A02_SizeFilterTextIsNormalizedOrRejected()
+        clsFormDriver.fnOnUI(Sub()
+            Dim cCases As New Dictionary(Of String, String) From {
+                {"1024", "1024"}, {">2048", "> 2048"}, {"<  10", "< 10"}, {"between 100 and 5000", "BETWEEN 100 AND 5000"},
+                {"abc", ""}, {"> x", ""}, {"< x", ""}, {"BETWEEN 100", ""}, {"= 5", ""}}
+            For Each oCase As KeyValuePair(Of String, String) In cCases
+                Assert.Equal(If(oCase.Value = "", "Invalid File Size Filter Format.", oCase.Value), oDrv.fnCall("fnValidateFSizeFilter", oCase.Key))
+            Next
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A02_GetFilesKeepsFilesByMaskSubFoldersAndSize()
+        clsFormDriver.fnOnUI(Sub()
+            Dim fnFound As Func(Of Boolean, String, String, String) = Function(bSubs, sMask, sSize) String.Join(",",
+                CType(oDrv.fnCall("GetFiles", bSubs, sRoot, sMask, sSize), Dictionary(Of String, String)).Values.OrderBy(Function(n) n))
+            Assert.Equal("a.txt,b.dat,c.txt", fnFound(True, "*.*", ""))
+            Assert.Equal("a.txt,b.dat", fnFound(False, "*.*", ""))
+            Assert.Equal("a.txt,c.txt", fnFound(True, "*.txt", ""))
+            Assert.Equal("b.dat", fnFound(True, "*.*", "100"))
+            Assert.Equal("b.dat,c.txt", fnFound(True, "*.*", "> 99"))
+            Assert.Equal("a.txt", fnFound(True, "*.*", "< 100"))
+            Assert.Equal("b.dat", fnFound(True, "*.*", "BETWEEN 3 AND 1000"))
+            Assert.Equal("File size filter exception.", Assert.Throws(Of ApplicationException)(Function() fnFound(True, "*.*", "> -5")).Message)
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub A03_RefreshReloadsFromTheRootInTheBox()
         clsFormDriver.fnOnUI(Sub()
             fnRefresh(sSize:="< 500")
@@ -143,6 +171,55 @@ Public Class ProgramTests
             oDrv.fnClick(oForm.cmdTCalculate)
             Assert.Equal({Path.Combine(sRoot, "a.txt"), "3", "900150983cd24fb0d6963f7d28e17f72", "a9993e364706816aba3e25717850c26c9cd0d89d"}, Assert.Single(fnResults()))
             Assert.Equal(0, oForm.mnuTSelectOption.SelectedIndex)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A05_DemoLevelGivesPlaceholdersOnBothPaths()
+        clsFormDriver.fnOnUI(Sub()
+            fnRefresh("a.txt")
+            oDrv.fnClick(oForm.cmdTCalculate)
+            Assert.Equal({"DEMO**d41d8cd98f00b204e9800998ecf8427e**DEMO", "DEMO**da39a3ee5e6b4b0d3255bfef95601890afd80709**DEMO"}, Assert.Single(fnResults()).Skip(2))
+            oForm.lstFiles.SetItemChecked(0, True)
+            oDrv.fnClick(oForm.cmdCalcHash)
+            Assert.Equal({"d41d8cd98f00b204e9800998ecf8427eDEMO", "da39a3ee5e6b4b0d3255bfef95601890afd80709DEMO"}, Assert.Single(fnResults()).Skip(2))
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A05_ProcessAllOrCheckedOnly()
+        clsFormDriver.fnOnUI(Sub()
+            oForm.iLicenseLevel = clsCDWLicense.eLicenseLevel.PRO_ONGOING
+            fnRefresh()
+            oForm.lstFiles.SetItemChecked(2, True)
+            oDrv.fnClick(oForm.cmdTCalculate)
+            Assert.Equal(CType(oForm.lstFiles.Items(2), clsFileNamePathPair).strPath, Assert.Single(fnResults())(0))
+            oForm.mnuTSelectOption.SelectedIndex = 0
+            oDrv.fnClick(oForm.cmdTCalculate)
+            Assert.Equal(3, fnResults().Count)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A05_A06_StopTakesEffectBetweenFiles()
+        clsFormDriver.fnOnUI(Sub()
+            oForm.iLicenseLevel = clsCDWLicense.eLicenseLevel.PRO_ONGOING
+            fnRefresh()
+            ' STOP is clicked while the first file is processed.
+            Dim oStop As EventHandler = Sub()
+                                            If oForm.sbarCurrentFile.Text.Length > 0 Then
+                                                If oForm.cmdTStopCalculate.Visible Then oForm.cmdTStopCalculate.PerformClick() Else oForm.cmdStopProcessing.PerformClick()
+                                            End If
+                                        End Sub
+            AddHandler oForm.sbarCurrentFile.TextChanged, oStop
+            oDrv.fnClick(oForm.cmdTCalculate)
+            Assert.Single(fnResults())
+            Assert.Equal("Processing cancelled by user.", oForm.sbarExMsg.Text)
+            oDrv.fnClick(oForm.mnuSelectAll)
+            oDrv.fnClick(oForm.cmdCalcHash)
+            RemoveHandler oForm.sbarCurrentFile.TextChanged, oStop
+            Assert.Single(fnResults())
+            Assert.Equal("Processing cancelled by user.", oForm.sbarStatus.Text)
         End Sub)
     End Sub
 
@@ -205,6 +282,18 @@ Public Class ProgramTests
             Assert.Equal("Save results canelled by user.", oForm.sbarStatus.Text)
             Assert.False(File.Exists(Path.Combine(sRoot, "out2.csv")))
         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A07_ComparerOrdersNumbersByValueAndTextByText()
+        Dim fnCompare As Func(Of Integer, SortOrder, String, String, Integer) = Function(iColumn, iOrder, sX, sY) Math.Sign(
+            New ListViewComparer(iColumn, iOrder).Compare(New ListViewItem({"row", sX}), New ListViewItem({"row", sY})))
+        Assert.Equal(-1, fnCompare(1, SortOrder.Ascending, "9", "10"))
+        Assert.Equal(1, fnCompare(1, SortOrder.Descending, "9", "10"))
+        Assert.Equal(1, fnCompare(1, SortOrder.Ascending, "b9", "a10"))
+        Assert.Equal(-1, fnCompare(1, SortOrder.Descending, "b9", "a10"))
+        ' A row lacking the column compares as empty text.
+        Assert.Equal(-1, fnCompare(2, SortOrder.Ascending, "9", "10") + New ListViewComparer(1, SortOrder.Ascending).Compare(New ListViewItem("row"), New ListViewItem({"row", "a"})))
     End Sub
 
     <Fact>
