@@ -293,7 +293,8 @@ Public Class ProgramTests
         Assert.Equal(1, fnCompare(1, SortOrder.Ascending, "b9", "a10"))
         Assert.Equal(-1, fnCompare(1, SortOrder.Descending, "b9", "a10"))
         ' A row lacking the column compares as empty text.
-        Assert.Equal(-1, fnCompare(2, SortOrder.Ascending, "9", "10") + New ListViewComparer(1, SortOrder.Ascending).Compare(New ListViewItem("row"), New ListViewItem({"row", "a"})))
+        Assert.Equal(0, fnCompare(2, SortOrder.Ascending, "9", "10"))
+        Assert.Equal(-1, Math.Sign(New ListViewComparer(1, SortOrder.Ascending).Compare(New ListViewItem("row"), New ListViewItem({"row", "a"}))))
     End Sub
 
     <Fact>
