@@ -239,15 +239,25 @@ Public Class ProgramTests
     <Fact>
     Public Sub A07_ColumnClicksSortUpDownThenStop()
         clsFormDriver.fnOnUI(Sub()
-            For Each sSize As String In {"10", "9", "100"}
-                oForm.lstResults.Items.Add(New ListViewItem({"p" & sSize, sSize, "m", "s"}))
-            Next
+            fnRefresh()
+            oDrv.fnClick(oForm.cmdTCalculate)
+            ' The header shown again after Calculate has more colours on screen than the rows' background.
+            Dim dtStart As DateTime = Now
+            Do While Now.Subtract(dtStart).TotalSeconds < 1
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            Loop
+            Dim oBand As New Drawing.Rectangle(oForm.lstResults.PointToScreen(New Drawing.Point(20, 2)), New Drawing.Size(oForm.lstResults.ClientSize.Width - 40, 14))
+            Using oShot As New Drawing.Bitmap(oBand.Width, oBand.Height)
+                Drawing.Graphics.FromImage(oShot).CopyFromScreen(oBand.Location, Drawing.Point.Empty, oBand.Size)
+                Assert.True((From x In Enumerable.Range(0, oBand.Width) From y In Enumerable.Range(0, oBand.Height) Select oShot.GetPixel(x, y)).Distinct.Count > 2)
+            End Using
             Dim fnSizes As Func(Of String) = Function() String.Join(",", fnResults().Select(Function(r) r(1)))
             oDrv.fnRaise(oForm.lstResults, "OnColumnClick", New ColumnClickEventArgs(1))
-            Assert.Equal("9,10,100", fnSizes())
+            Assert.Equal("3,100,1000", fnSizes())
             Assert.Contains("Sort Order: Ascending", oForm.ToolTip1.GetToolTip(oForm.lstResults))
             oDrv.fnRaise(oForm.lstResults, "OnColumnClick", New ColumnClickEventArgs(1))
-            Assert.Equal("100,10,9", fnSizes())
+            Assert.Equal("1000,100,3", fnSizes())
             Assert.Contains("Sort Order: Descending", oForm.ToolTip1.GetToolTip(oForm.lstResults))
             oDrv.fnRaise(oForm.lstResults, "OnColumnClick", New ColumnClickEventArgs(1))
             Assert.Equal("", oForm.ToolTip1.GetToolTip(oForm.lstResults))

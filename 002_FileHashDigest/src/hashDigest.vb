@@ -1654,6 +1654,14 @@ Public Class hashDigest
         lstResults.Columns(3).Width = lstResults.Width - (lstResults.Columns(0).Width + lstResults.Columns(1).Width + lstResults.Columns(2).Width)
     End Sub
     '*********************************************************************************************************************
+    Private Sub lstResults_VisibleChanged(sender As System.Object, e As System.EventArgs) Handles lstResults.VisibleChanged
+        ' Mono shows a hidden Details list again with its rows over its header until a new layout.
+        If lstResults.Visible Then
+            lstResults.BeginUpdate()
+            lstResults.EndUpdate()
+        End If
+    End Sub
+    '*********************************************************************************************************************
     Private Sub mnuGenMD5_Click(sender As System.Object, e As System.EventArgs) Handles mnuGenMD5.Click
         Try
             fnCleanSBar()
