@@ -178,49 +178,51 @@ Public Class LibraryTests
         Assert.Equal("", modCommon.SHA1CalcFile(fnFile("missing")))
     End Sub
 
-    ''' <summary>A titled top-level window that stays a child of the display's root.</summary>
-    Private Class clsTopWindow
-        Inherits Form
-
-        Protected Overrides ReadOnly Property CreateParams As CreateParams
-            Get
-                Dim oParams As CreateParams = MyBase.CreateParams
-                oParams.Style = &H80000000 'WS_POPUP
-                Return oParams
-            End Get
-        End Property
-    End Class
-
     ''' <summary>The display's handle of the visible window with this title, found as the library walks them.</summary>
     Private Shared Function fnFindWindow(sTitle As String) As IntPtr
         Dim hWnd As IntPtr = modCommonAPIs.GetTopWindow(IntPtr.Zero)
         Do Until hWnd = IntPtr.Zero
             Dim sText As New Text.StringBuilder(256)
-            If modCommonAPIs.GetWindowText(hWnd, sText, 255) > 0 AndAlso sText.ToString = sTitle Then Return hWnd
+            If modCommonAPIs.IsWindowVisible(hWnd) AndAlso modCommonAPIs.GetWindowText(hWnd, sText, 255) > 0 AndAlso sText.ToString = sTitle Then Return hWnd
             hWnd = modCommonAPIs.GetWindow(hWnd, modCommonAPIs.GW_HWNDNEXT)
         Loop
         Return IntPtr.Zero
     End Function
 
+    ''' <summary>Restacks hWnd directly below hAfter and waits for the window manager, which restacks its frames in its own time.</summary>
+    Private Shared Sub fnStackBelow(hWnd As IntPtr, hAfter As IntPtr)
+        modCommon.SetZOrderAfter(hWnd, hAfter)
+        Dim dtStart As DateTime = Now
+        Do Until modCommonAPIs.GetWindow(hAfter, modCommonAPIs.GW_HWNDNEXT) = hWnd OrElse Now.Subtract(dtStart).TotalSeconds > 20
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
     <Fact>
     Public Sub C11_WindowZOrder()
         clsFormDriver.fnOnUI(Sub()
-            Dim cForms As List(Of clsTopWindow) = Enumerable.Range(0, 4).Select(Function(i) New clsTopWindow With {.Text = "zorder " & i & " " & Guid.NewGuid.ToString}).ToList
+            Dim cForms As List(Of Form) = Enumerable.Range(0, 4).Select(Function(i) New Form With {.Text = "zorder " & i & " " & Guid.NewGuid.ToString}).ToList
             cForms.ForEach(Sub(f) f.Show())
-            Application.DoEvents()
             Try
-                Dim h() As IntPtr = cForms.Select(Function(f) fnFindWindow(f.Text)).ToArray
+                ' The window manager frames and maps the forms in its own time.
+                Dim h() As IntPtr
+                Dim dtStart As DateTime = Now
+                Do
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(10)
+                    h = cForms.Select(Function(f) fnFindWindow(f.Text)).ToArray
+                Loop While h.Contains(IntPtr.Zero) AndAlso Now.Subtract(dtStart).TotalSeconds < 60
                 Assert.DoesNotContain(IntPtr.Zero, h)
                 ' Window 3 on top, then 0, 1 and 2 directly below one another.
-                modCommon.SetZOrderAfter(h(0), h(3))
-                modCommon.SetZOrderAfter(h(1), h(0))
-                modCommon.SetZOrderAfter(h(2), h(1))
+                fnStackBelow(h(0), h(3))
+                fnStackBelow(h(1), h(0))
+                fnStackBelow(h(2), h(1))
                 Dim z() As Integer = h.Take(3).Select(Function(x) modCommon.ZOrder(x.ToInt32)).ToArray
                 Assert.InRange(z(0), 1, 1000)
                 Assert.Equal({z(0), z(0) + 1, z(0) + 2}, z)
                 Assert.Equal(z(0) = 1, modCommon.IsOnTop(h(0).ToInt32))
                 Assert.False(modCommon.IsOnTop(h(1).ToInt32))
-                modCommon.SetZOrderAfter(h(0), h(2))
+                fnStackBelow(h(0), h(2))
                 Assert.Equal({z(0), z(0) + 1, z(0) + 2}, {1, 2, 0}.Select(Function(i) modCommon.ZOrder(h(i).ToInt32)))
             Finally
                 cForms.ForEach(Sub(f) f.Close())

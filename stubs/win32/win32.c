@@ -2,7 +2,8 @@
  * STAND-IN for the Windows user32 and advapi32 calls that CommonLibrary's modCommonAPIs declares
  * (window z-order and the user name): Windows is not on these machines. It answers from the X
  * display the program runs on. Window handles are the X ids of the top-level windows, the root
- * window's children. CommonLibrary.dll.config maps both DLLs here.
+ * window's children; a window manager's frame has the title of its client. CommonLibrary.dll.config
+ * maps both DLLs here.
  */
 #include <X11/Xlib.h>
 #include <pwd.h>
@@ -72,12 +73,25 @@ int IsWindowVisible(intptr_t hwnd) {
     return visible;
 }
 
-int GetWindowTextA(intptr_t hwnd, char *text, int max) {
+/* A window's name, or, when it has none (a window manager's frame), that of the first window
+ * inside it that has one (its client), as a framed window has its title on Windows. */
+static char *name_of(Window window) {
+    Window root, parent, *list = NULL;
+    unsigned int n = 0, i;
     char *name = NULL;
+    if (XFetchName(dpy, window, &name) && name) return name;
+    if (XQueryTree(dpy, window, &root, &parent, &list, &n))
+        for (i = 0; i < n && !name; i++) name = name_of(list[i]);
+    if (list) XFree(list);
+    return name;
+}
+
+int GetWindowTextA(intptr_t hwnd, char *text, int max) {
+    char *name;
     int length = 0;
     if (max <= 0 || !begin()) return 0;
     text[0] = 0;
-    if (XFetchName(dpy, (Window)hwnd, &name) && name) {
+    if ((name = name_of((Window)hwnd))) {
         strncpy(text, name, max - 1);
         text[max - 1] = 0;
         length = (int)strlen(text);
