@@ -495,7 +495,14 @@ Public Class modCommon
     End Function
 
     Public Shared Function MD5HashFile(sPath As String) As String
-        Dim mdCrypto As MD5CryptoServiceProvider = New MD5CryptoServiceProvider()
+        Return HashFile(New MD5CryptoServiceProvider(), sPath)
+    End Function
+
+    Public Shared Function SHA1CalcFile(sPath As String) As String
+        Return HashFile(New SHA1CryptoServiceProvider(), sPath)
+    End Function
+
+    Private Shared Function HashFile(mdCrypto As HashAlgorithm, sPath As String) As String
         Dim aHash() As Byte = New Byte() {}
         Dim fStream As Stream
         Try
@@ -510,25 +517,6 @@ Public Class modCommon
         Catch ex As Exception
             fStream = Nothing
             mdCrypto = Nothing
-            Return ""
-        End Try
-    End Function
-
-    Public Shared Function SHA1CalcFile(sPath As String) As String
-        Dim shaCrypto As SHA1CryptoServiceProvider = New SHA1CryptoServiceProvider()
-        Dim aHash() As Byte = New Byte() {}
-        Dim fStream As Stream
-        Try
-            fStream = New FileStream(sPath, FileMode.Open, FileAccess.Read)
-            aHash = shaCrypto.ComputeHash(fStream)
-            fStream.Close()
-            fStream = Nothing
-            shaCrypto = Nothing
-            ' Lowercase hex, as MD5HashFile. Returns "" on any failure.
-            Return BytesToString(aHash).ToLower
-        Catch ex As Exception
-            fStream = Nothing
-            shaCrypto = Nothing
             Return ""
         End Try
     End Function
