@@ -192,10 +192,7 @@ Public Class LibraryTests
     ''' <summary>Restacks hWnd directly below hAfter and waits for the window manager, which restacks its frames in its own time.</summary>
     Private Shared Sub fnStackBelow(hWnd As IntPtr, hAfter As IntPtr)
         modCommon.SetZOrderAfter(hWnd, hAfter)
-        Dim dtStart As DateTime = Now
-        Do Until modCommonAPIs.GetWindow(hAfter, modCommonAPIs.GW_HWNDNEXT) = hWnd OrElse Now.Subtract(dtStart).TotalSeconds > 20
-            Threading.Thread.Sleep(10)
-        Loop
+        clsFormDriver.fnWaitFor(Function() modCommonAPIs.GetWindow(hAfter, modCommonAPIs.GW_HWNDNEXT) = hWnd)
     End Sub
 
     <Fact>
@@ -205,13 +202,11 @@ Public Class LibraryTests
             cForms.ForEach(Sub(f) f.Show())
             Try
                 ' The window manager frames and maps the forms in its own time.
-                Dim h() As IntPtr
-                Dim dtStart As DateTime = Now
-                Do
-                    Application.DoEvents()
-                    Threading.Thread.Sleep(10)
-                    h = cForms.Select(Function(f) fnFindWindow(f.Text)).ToArray
-                Loop While h.Contains(IntPtr.Zero) AndAlso Now.Subtract(dtStart).TotalSeconds < 60
+                Dim h() As IntPtr = Nothing
+                clsFormDriver.fnWaitFor(Function()
+                                            h = cForms.Select(Function(f) fnFindWindow(f.Text)).ToArray
+                                            Return Not h.Contains(IntPtr.Zero)
+                                        End Function, 60)
                 Assert.DoesNotContain(IntPtr.Zero, h)
                 ' Window 3 on top, then 0, 1 and 2 directly below one another.
                 fnStackBelow(h(0), h(3))

@@ -243,10 +243,7 @@ Public Class ProgramTests
             oDrv.fnClick(oForm.cmdTCalculate)
             ' The header shown again after Calculate has more colours on screen than the rows' background.
             Dim dtStart As DateTime = Now
-            Do While Now.Subtract(dtStart).TotalSeconds < 1
-                Application.DoEvents()
-                Threading.Thread.Sleep(10)
-            Loop
+            clsFormDriver.fnWaitFor(Function() Now.Subtract(dtStart).TotalSeconds >= 1)
             Dim oBand As New Drawing.Rectangle(oForm.lstResults.PointToScreen(New Drawing.Point(20, 2)), New Drawing.Size(oForm.lstResults.ClientSize.Width - 40, 14))
             Using oShot As New Drawing.Bitmap(oBand.Width, oBand.Height)
                 Drawing.Graphics.FromImage(oShot).CopyFromScreen(oBand.Location, Drawing.Point.Empty, oBand.Size)

@@ -95,11 +95,11 @@ Public Class clsFormDriver
         Return sText
     End Function
 
-    ''' <summary>Pumps messages until bDone answers True, failing after 20 seconds.</summary>
-    Public Sub fnWaitFor(bDone As Func(Of Boolean))
+    ''' <summary>Pumps messages until bDone answers True, failing after iSeconds.</summary>
+    Public Shared Sub fnWaitFor(bDone As Func(Of Boolean), Optional iSeconds As Integer = 20)
         Dim dtStart As DateTime = Now
         Do Until bDone()
-            If Now.Subtract(dtStart).TotalSeconds > 20 Then Throw New TimeoutException("The form did not get there.")
+            If Now.Subtract(dtStart).TotalSeconds > iSeconds Then Throw New TimeoutException("The form did not get there.")
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         Loop
@@ -140,9 +140,6 @@ Public Class clsFormDriver
         If Not oForm.IsDisposed Then oForm.Close()
         ' The closing fade leaves X events behind; pumping them lets the next window map.
         Dim dtStart As DateTime = Now
-        Do While Now.Subtract(dtStart).TotalSeconds < 2
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
+        fnWaitFor(Function() Now.Subtract(dtStart).TotalSeconds >= 2)
     End Sub
 End Class
