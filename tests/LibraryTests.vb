@@ -80,7 +80,7 @@ Public Class LibraryTests
         Dim sDisk As String = Directory.GetDirectories("/sys/block").Select(Function(d) Path.GetFileName(d)).Where(Function(n) Not (n.StartsWith("loop") OrElse n.StartsWith("ram") OrElse n.StartsWith("zram"))).OrderBy(Function(n) n, StringComparer.Ordinal).FirstOrDefault
         Dim sSerial As String = "/sys/block/" & sDisk & "/device/serial"
         Assert.Equal(If(sDisk IsNot Nothing AndAlso File.Exists(sSerial), File.ReadAllText(sSerial).Trim, ""), modCommon.GetPCSerial())
-        Dim sVMware As String = Directory.GetDirectories("/sys/class/net").OrderBy(Function(n) n, StringComparer.Ordinal).Select(Function(n) File.ReadAllText(Path.Combine(n, "address")).Trim.ToUpper).FirstOrDefault(Function(m) m.StartsWith("00:50:56") OrElse m.StartsWith("00:0C:29"))
+        Dim sVMware As String = Directory.GetDirectories("/sys/class/net").OrderBy(Function(n) n, StringComparer.Ordinal).Select(Function(n) File.ReadAllText(Path.Combine(n, "address")).Trim.ToUpper).FirstOrDefault(Function(m) m.StartsWith("00:50:56") OrElse m.StartsWith("00:0C:29") OrElse m.StartsWith("00:05:69"))
         Assert.Equal(If(sVMware, ""), modCommon.GetMACAddress())
     End Sub
 
@@ -159,6 +159,9 @@ Public Class LibraryTests
         Assert.Equal("255(10) = FF(16)", modCommon.Dec2Hex(255, True))
         Assert.Equal("100", modCommon.Dec2Oct(64, False))
         Assert.Equal("8(10) = 10(8)", modCommon.Dec2Oct(8, True))
+        Assert.Equal("0", modCommon.Dec2Hex(0, False))
+        Assert.Equal("0", modCommon.Dec2Oct(0, False))
+        Assert.Equal("2540BE400", modCommon.Dec2Hex(10000000000L, False))
         Assert.Equal("AB", modCommon.Bits2String("4142"))
         Assert.Equal("A", modCommon.Bits2String("414"))
         Assert.Equal("", modCommon.Bits2String("41ZZ"))
@@ -217,6 +220,11 @@ Public Class LibraryTests
                 Assert.Equal({z(0), z(0) + 1, z(0) + 2}, z)
                 Assert.Equal(z(0) = 1, modCommon.IsOnTop(h(0).ToInt32))
                 Assert.False(modCommon.IsOnTop(h(1).ToInt32))
+                ' The window at the very top is on top, first in the order; a window not in the list has none.
+                Dim hTop As IntPtr = modCommonAPIs.GetTopWindow(IntPtr.Zero)
+                Assert.True(modCommon.IsOnTop(hTop.ToInt32))
+                Assert.Equal(1, modCommon.ZOrder(hTop.ToInt32))
+                Assert.Equal(-1, modCommon.ZOrder(0))
                 fnStackBelow(h(0), h(2))
                 Assert.Equal({z(0), z(0) + 1, z(0) + 2}, {1, 2, 0}.Select(Function(i) modCommon.ZOrder(h(i).ToInt32)))
             Finally

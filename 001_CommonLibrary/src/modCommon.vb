@@ -111,14 +111,13 @@ Public Class modCommon
         Try
             tmpReg = OpenKeyRoot(bIs64, iHive)
             If IsNothing(tmpReg) Then Throw New System.ApplicationException("Unable to open registry key (107)")
-            ' The sub-key is requested writable even though this only reads.
-            tmpReg = tmpReg.OpenSubKey(sKeyPath, True)
+            tmpReg = tmpReg.OpenSubKey(sKeyPath)
             If IsNothing(tmpReg) Then Throw New System.ApplicationException("Unable to open registry sub-key (109)")
             ' A missing value makes ToString throw, so a missing key, a missing value and an empty
             ' value all return "".
-            Dim sValue As String = tmpReg.GetValue(sValueName).ToString()
+            Dim oValue As Object = tmpReg.GetValue(sValueName)
             tmpReg.Close()
-            Return sValue
+            Return oValue.ToString()
         Catch ex As Exception
             Return ""
         End Try
@@ -322,7 +321,7 @@ Public Class modCommon
                     If Not oMO("MACAddress") Is Nothing Then
                         macAddress = oMO("MACAddress").ToString()
                         'Support for wmvare: 00:05:69, 00:0C:29, 00:50:56  
-                        If macAddress.Substring(0, 8) = "00:50:56" Or macAddress.Substring(0, 8).ToUpper = "00:0C:29" Then
+                        If macAddress.Substring(0, 8) = "00:50:56" Or macAddress.Substring(0, 8).ToUpper = "00:0C:29" Or macAddress.Substring(0, 8) = "00:05:69" Then
                             VMMACAddress = macAddress
                             Exit For
                         End If
@@ -363,9 +362,10 @@ Public Class modCommon
             Dim bnFormatter As BinaryFormatter = New BinaryFormatter
             bnFormatter.Binder = New ListTypeBinder(GetType(String))
             Dim tList As New List(Of String)
-            Dim oStream As FileStream = File.OpenRead(sPath)
-            tList = bnFormatter.Deserialize(oStream)
-            oStream.Close()
+            Using oStream As FileStream = File.OpenRead(sPath)
+                tList = bnFormatter.Deserialize(oStream)
+                oStream.Close()
+            End Using
             Return tList
         Catch ex As Exception
             Throw ex
@@ -398,9 +398,10 @@ Public Class modCommon
             Dim bnFormatter As BinaryFormatter = New BinaryFormatter
             bnFormatter.Binder = New ListTypeBinder(GetType(Integer))
             Dim tList As New List(Of Integer)
-            Dim oStream As FileStream = File.OpenRead(sPath)
-            tList = bnFormatter.Deserialize(oStream)
-            oStream.Close()
+            Using oStream As FileStream = File.OpenRead(sPath)
+                tList = bnFormatter.Deserialize(oStream)
+                oStream.Close()
+            End Using
             Return tList
         Catch ex As Exception
             Throw ex
@@ -411,16 +412,17 @@ Public Class modCommon
         Dim HexNum As String
         Dim j, idx As Integer
         ' The array gets one row per hex digit plus spare rows, and CInt rounds rather than
-        ' truncates. Spare rows yield leading zeros that TrimStart removes. Example: 255 gives
+        ' truncates; zero is sized as 1. Spare rows yield leading zeros that TrimStart removes,
+        ' leaving a single "0" for zero. Example: 255 gives
         ' Log(255)/Log(16)+1 = 2.998, rounded to 3, so three passes build "FF0", reversed to
         ' "0FF", trimmed to "FF".
-        Dim HexArr(CInt(Math.Log(DecNum) / Math.Log(16) + 1), 2) As String
+        Dim HexArr(CInt(Math.Log(Math.Max(DecNum, 1)) / Math.Log(16) + 1), 2) As String
         HexArr(0, 1) = DecNum
         j = 1
         HexNum = ""
         For idx = 1 To UBound(HexArr, 1)
-            HexArr(j, 1) = CInt(HexArr(j - 1, 1)) \ 16
-            Select Case CInt(HexArr(j - 1, 1)) Mod 16
+            HexArr(j, 1) = CLng(HexArr(j - 1, 1)) \ 16
+            Select Case CLng(HexArr(j - 1, 1)) Mod 16
                 Case 10
                     HexArr(j, 2) = "A"
                 Case 11
@@ -434,13 +436,13 @@ Public Class modCommon
                 Case 15
                     HexArr(j, 2) = "F"
                 Case Else
-                    HexArr(j, 2) = CStr(CInt(HexArr(j - 1, 1)) Mod 16)
+                    HexArr(j, 2) = CStr(CLng(HexArr(j - 1, 1)) Mod 16)
             End Select
             HexNum = HexNum & HexArr(j, 2)
             j = j + 1
         Next
         HexNum = StrReverse(HexNum)
-        HexNum = HexNum.TrimStart("0"c)
+        HexNum = HexNum.TrimStart("0"c).PadLeft(1, "0"c)
         If ShowDecNum Then
             HexNum = CStr(DecNum) + "(10) = " + HexNum + "(16)"
         End If
@@ -452,7 +454,7 @@ Public Class modCommon
         Dim j, idx As Integer
         ' Same sizing as Dec2Hex, in base 8. Example: 64 gives 2+1 = 3 rows, the passes produce
         ' "001", reversed to "100".
-        Dim OctArr(CInt(Math.Log(DecNum) / Math.Log(8) + 1), 2) As Integer
+        Dim OctArr(CInt(Math.Log(Math.Max(DecNum, 1)) / Math.Log(8) + 1), 2) As Integer
         OctArr(0, 1) = DecNum
         j = 1
         OctNum = ""
@@ -463,7 +465,7 @@ Public Class modCommon
             j = j + 1
         Next
         OctNum = StrReverse(OctNum)
-        OctNum = OctNum.TrimStart("0"c)
+        OctNum = OctNum.TrimStart("0"c).PadLeft(1, "0"c)
         If ShowDecNum Then
             OctNum = CStr(DecNum) + "(10) = " + OctNum + "(8)"
         End If
@@ -764,9 +766,6 @@ Public Class modCommon
         hTmp = GetTopWindow(nullIntPtr)
         i = 1
         Do While True
-            hTmp = GetWindow(hTmp, GW_HWNDNEXT)
-            ' Moves to the next window before comparing, so the window returned by GetTopWindow is
-            ' itself never counted or matched.
             If hTmp = hwnd Then
                 Exit Do
             End If
@@ -782,8 +781,9 @@ Public Class modCommon
                     i += 1
                 End If
             End If
+            hTmp = GetWindow(hTmp, GW_HWNDNEXT)
         Loop
-        ' True only when no visible window with a title lies between the top window and hwnd.
+        ' True only when no visible window with a title lies above hwnd.
         ' Reaching the end of the list returns False.
         If i = &H1 Then
             Return True
@@ -805,7 +805,6 @@ Public Class modCommon
             hwndHolderInteger = GetTopWindow(nullIntptr)
             i = 1
             While hwndHolderInteger.ToInt64() > 0
-                hwndHolderInteger = GetWindow(hwndHolderInteger, GW_HWNDNEXT)
                 If hwndHolderInteger = hWnd Then
                     Return i
                 End If
@@ -818,6 +817,7 @@ Public Class modCommon
                         i += 1
                     End If
                 End If
+                hwndHolderInteger = GetWindow(hwndHolderInteger, GW_HWNDNEXT)
             End While
             Return -1
         Catch ex As Exception
