@@ -151,12 +151,17 @@ Public Class ProgramTests
             fnRefresh()
             oForm.lstFiles.SetItemChecked(1, True)
             Assert.Equal(1, oForm.mnuTSelectOption.SelectedIndex)
+            Assert.Equal("SELECTED FILE COUNT:  1", oForm.lblSelectedCount.Text)
+            ' Unchecking the only checked file goes back to processing all.
+            oForm.lstFiles.SetItemChecked(1, False)
+            Assert.Equal(0, oForm.mnuTSelectOption.SelectedIndex)
             oDrv.fnClick(oForm.mnuSelectAll)
             Assert.Equal(3, oForm.lstFiles.CheckedItems.Count)
             Assert.Equal("SELECTED FILE COUNT: 3", oForm.lblSelectedCount.Text)
             oDrv.fnClick(oForm.mnuClearAll)
             Assert.Equal(0, oForm.lstFiles.CheckedItems.Count)
             Assert.Equal("SELECTED FILE COUNT:  0", oForm.lblSelectedCount.Text)
+            Assert.Equal(0, oForm.mnuTSelectOption.SelectedIndex)
             oDrv.fnClick(oForm.mnuSelectAllContext)
             oDrv.fnClick(oForm.mnuClearAllContext)
             Assert.Equal(0, oForm.lstFiles.CheckedItems.Count)
@@ -267,10 +272,11 @@ Public Class ProgramTests
         clsFormDriver.fnOnUI(Sub()
             oForm.iLicenseLevel = clsCDWLicense.eLicenseLevel.PRO_ONGOING
             oForm.lstResults.Items.Add(New ListViewItem({"C:\x.txt", "3", "m", "s"}))
+            oForm.lstResults.Items.Add(New ListViewItem({"C:\y,z.txt", "2", "m2", "s2"}))
             Dim sCsv As String = Path.Combine(sRoot, "out.csv")
             oForm.dlgSaveCSV.FileName = sCsv
             oDrv.fnClick(oForm.cmdTSaveResults)
-            Assert.Equal("Path,Size,MD5,SHA1" & vbCrLf & "C:\x.txt,3,m,s", File.ReadAllText(sCsv))
+            Assert.Equal("Path,Size,MD5,SHA1" & vbCrLf & "C:\x.txt,3,m,s" & vbCrLf & """C:\y,z.txt"",2,m2,s2", File.ReadAllText(sCsv))
             ' No: the next suffixed name is written, and the user is told.
             oDrv.cAnswers.Enqueue(DialogResult.OK)
             oDrv.cAnswers.Enqueue(DialogResult.No)

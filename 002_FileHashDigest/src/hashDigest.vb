@@ -906,12 +906,12 @@ Public Class hashDigest
     '*********************************************************************************************************************
     Private Sub lstFiles_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles lstFiles.ItemCheck
         ' ItemCheck fires before the check state changes, so CheckedItems.Count here still
-        ' holds the count from before this click. That is why e.NewValue decides the mode when
-        ' nothing was checked yet. Example: checking the first file sees a count of 0 and
-        ' NewValue Checked, so "PROCESS CHECKED ONLY" is chosen, while the label still shows
-        ' 0.
-        lblSelectedCount.Text = "SELECTED FILE COUNT:  " & lstFiles.CheckedItems.Count.ToString
-        If lstFiles.CheckedItems.Count > 0 Then                                             'select the "process checked only" option when items are checked
+        ' holds the count from before this click. iOthers leaves this item out of it, and
+        ' e.NewValue decides the mode when no other file is checked. Example: unchecking the
+        ' only checked file sees no others and NewValue Unchecked, so "PROCESS ALL" is chosen.
+        Dim iOthers As Integer = lstFiles.CheckedItems.Count - If(e.CurrentValue = CheckState.Checked, 1, 0)
+        lblSelectedCount.Text = "SELECTED FILE COUNT:  " & (iOthers + If(e.NewValue = CheckState.Checked, 1, 0)).ToString
+        If iOthers > 0 Then                                                                 'select the "process checked only" option when items are checked
             mnuTSelectOption.SelectedIndex = 1
         Else
             If e.NewValue = CheckState.Checked Then                                         'select the "process checked only" option when box is checked
@@ -1063,19 +1063,19 @@ Public Class hashDigest
         Try
             ' The header row comes first, and each result row is preceded by CRLF, so the text
             ' ends without a line break. Fields are written as they appear in the grid, in its
-            ' current order.
+            ' current order, quoted by fnCsvField where they hold a comma, quote or line break.
             Dim strBuffer As New Text.StringBuilder("Path,Size,MD5,SHA1")
             Dim idx As Integer
             With lstResults
                 For idx = 0 To .Items.Count - 1
                     strBuffer.Append(vbCrLf)                                                    'Format lisview results into an csv file buffer
-                    strBuffer.Append(.Items(idx).SubItems(0).Text)
+                    strBuffer.Append(fnCsvField(.Items(idx).SubItems(0).Text))
                     strBuffer.Append(",")
-                    strBuffer.Append(.Items(idx).SubItems(1).Text)
+                    strBuffer.Append(fnCsvField(.Items(idx).SubItems(1).Text))
                     strBuffer.Append(",")
-                    strBuffer.Append(.Items(idx).SubItems(2).Text)
+                    strBuffer.Append(fnCsvField(.Items(idx).SubItems(2).Text))
                     strBuffer.Append(",")
-                    strBuffer.Append(.Items(idx).SubItems(3).Text)
+                    strBuffer.Append(fnCsvField(.Items(idx).SubItems(3).Text))
                 Next
             End With
             Return strBuffer.ToString
@@ -1083,6 +1083,11 @@ Public Class hashDigest
             ' On failure an empty string is returned instead of an exception.
             Return ""
         End Try
+    End Function
+    '*********************************************************************************************************************
+    Private Function fnCsvField(strField As String) As String
+        If strField.IndexOfAny({","c, """"c, vbCr(0), vbLf(0)}) < 0 Then Return strField
+        Return """" & strField.Replace("""", """""") & """"
     End Function
     '*********************************************************************************************************************
     Private Sub sbarStatus_Click(sender As System.Object, e As System.EventArgs) Handles sbarStatus.Click
@@ -1601,15 +1606,20 @@ Public Class hashDigest
                 If iSortOrder = SortOrder.Ascending Then
                     Dim img As Bitmap = My.Resources.SortAscend
                     e.Graphics.DrawImage(img, rect)
+                    img.Dispose()
                 ElseIf iSortOrder = SortOrder.Descending Then
                     Dim img As Bitmap = My.Resources.SortDescend
                     e.Graphics.DrawImage(img, rect)
+                    img.Dispose()
                 End If
             End If
             Dim f As New Font(lstResults.Font.Name, lstResults.Font.Size, FontStyle.Bold)
             Dim pSuffix As New Font("Seqoe UI", 8, FontStyle.Regular)
             If pSuffix.Name = "Segoe" Then f = New Font("Seqoe", lstResults.Font.Size, FontStyle.Bold)
             e.Graphics.DrawString(e.Header.Text, f, Brushes.LightSlateGray, e.Bounds, Format)
+            f.Dispose()
+            pSuffix.Dispose()
+            Format.Dispose()
         Catch ex As Exception
             Exit Sub
         End Try
@@ -1619,8 +1629,11 @@ Public Class hashDigest
         ' Selected rows get a gradient fill and light text, and the default renderer draws the
         ' rest. OwnerDraw is set in the designer, so this handler draws every cell.
         If e.Item.Selected Then
-            e.Graphics.FillRectangle(New LinearGradientBrush(e.Bounds, Color.LightSlateGray, Color.DarkSlateGray, LinearGradientMode.Vertical), e.Bounds)
-            e.Graphics.DrawString(e.SubItem.Text, New Font(lstResults.Font.Name, lstResults.Font.Size, FontStyle.Regular), Brushes.PaleTurquoise, e.Bounds)
+            Using oBrush As New LinearGradientBrush(e.Bounds, Color.LightSlateGray, Color.DarkSlateGray, LinearGradientMode.Vertical), _
+                  oFont As New Font(lstResults.Font.Name, lstResults.Font.Size, FontStyle.Regular)
+                e.Graphics.FillRectangle(oBrush, e.Bounds)
+                e.Graphics.DrawString(e.SubItem.Text, oFont, Brushes.PaleTurquoise, e.Bounds)
+            End Using
         Else
             e.DrawText()
         End If
