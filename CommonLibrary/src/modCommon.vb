@@ -255,7 +255,7 @@ Public Class modCommon
             If iNext > 0 Then
                 sReturn = sReturn & Integer2AlphaSuffix(iNext)
             End If
-            sReturn = sReturn & Convert.ToString(Chr(65 + (iNumber Mod 26)))
+            sReturn = sReturn & Chr(65 + (iNumber Mod 26))
             Return sReturn
         Catch ex As Exception
             Throw ex
@@ -295,7 +295,7 @@ Public Class modCommon
             For Each oMO As ManagementObject In oMOC
                 ' Returns the serial of the first drive matching PHYSICALDRIVE0, or "" when none
                 ' matches or WMI fails.
-                If oMO("Path").ToString().ToUpper().IndexOf("PHYSICALDRIVE0") > (-1) Then
+                If oMO("Path").ToString().ToUpper().IndexOf("PHYSICALDRIVE0") > -1 Then
                     Return oMO("SerialNumber").ToString()
                 End If
             Next
@@ -482,10 +482,10 @@ Public Class modCommon
             Dim UE As UTF8Encoding = New UTF8Encoding
             Dim HashValue As StringBuilder = New StringBuilder
             Try
-                Dim MDiB() As Byte = md5.ComputeHash(UE.GetBytes(sBase))
-                HashValue = New StringBuilder(MDiB.Length)
-                For iCounter As Integer = 0 To MDiB.Length - 1
-                    HashValue.Append(MDiB(iCounter).ToString("X2"))
+                Dim aHash() As Byte = md5.ComputeHash(UE.GetBytes(sBase))
+                HashValue = New StringBuilder(aHash.Length)
+                For iCounter As Integer = 0 To aHash.Length - 1
+                    HashValue.Append(aHash(iCounter).ToString("X2"))
                 Next
                 Return HashValue.ToString
             Catch ex As Exception
@@ -614,7 +614,7 @@ Public Class modCommon
 
     Public Shared Function NormalizeDelimiter(sLine As String, chNewDelimiter As Char) As String
         Try
-            If sLine.IndexOf(Chr(34)) > (-1) Then
+            If sLine.IndexOf(Chr(34)) > -1 Then
                 ' Quote-comma-quote, comma-quote and quote-comma all become the new delimiter,
                 ' then outer quotes are trimmed and leftover commas replaced. Example with ';':
                 ' "a","b",c becomes a;b;c. A comma inside a quoted field also becomes a delimiter.
@@ -762,8 +762,7 @@ Public Class modCommon
         Dim hTmp As IntPtr
         Dim i As Integer
         Dim sBuff As System.Text.StringBuilder
-        Dim nullIntPtr As New System.IntPtr(0)
-        hTmp = GetTopWindow(nullIntPtr)
+        hTmp = GetTopWindow(IntPtr.Zero)
         i = 1
         Do While True
             If hTmp = hwnd Then
@@ -785,7 +784,7 @@ Public Class modCommon
         Loop
         ' True only when no visible window with a title lies above hwnd.
         ' Reaching the end of the list returns False.
-        If i = &H1 Then
+        If i = 1 Then
             Return True
         Else
             Return False
@@ -798,26 +797,25 @@ Public Class modCommon
     ''' </summary>
     Public Shared Function ZOrder(hWnd As Integer) As Integer
         Try
-            Dim hwndHolderInteger As IntPtr
+            Dim hTmp As IntPtr
             Dim i As Integer
             Dim sBuff As System.Text.StringBuilder
-            Dim nullIntptr As New System.IntPtr(0)
-            hwndHolderInteger = GetTopWindow(nullIntptr)
+            hTmp = GetTopWindow(IntPtr.Zero)
             i = 1
-            While hwndHolderInteger.ToInt64() > 0
-                If hwndHolderInteger = hWnd Then
+            While hTmp.ToInt64() > 0
+                If hTmp = hWnd Then
                     Return i
                 End If
                 'Test if the next hWnd is really a window.
                 'There are invisible windows too
-                If IsWindowVisible(hwndHolderInteger) Then
+                If IsWindowVisible(hTmp) Then
                     'only count visible ones
                     sBuff = New System.Text.StringBuilder(256)
-                    If GetWindowText(hwndHolderInteger, sBuff, 255) Then
+                    If GetWindowText(hTmp, sBuff, 255) Then
                         i += 1
                     End If
                 End If
-                hwndHolderInteger = GetWindow(hwndHolderInteger, GW_HWNDNEXT)
+                hTmp = GetWindow(hTmp, GW_HWNDNEXT)
             End While
             Return -1
         Catch ex As Exception
@@ -875,13 +873,13 @@ Public Class modCommon
     Public Shared Function FindUserName() As String
         Try
             Dim UserName As String = Space(255)
-            Dim ErrorCode As Boolean = False
+            Dim bSuccess As Boolean = False
             Dim UserLength As Integer = UserName.Length
-            ErrorCode = GetUserName(UserName, UserLength)
-            If ErrorCode Then ' Successfully 
+            bSuccess = GetUserName(UserName, UserLength)
+            If bSuccess Then
                 ' The buffer starts as 255 spaces. The terminating null and unused padding are
                 ' stripped from the name.
-                Return UserName.ToString().Replace(vbNullChar, "").Trim
+                Return UserName.Replace(vbNullChar, "").Trim
             Else
                 Return ""
             End If
