@@ -344,11 +344,10 @@ Public Class hashDigest
         ' all three places.
         Try
             'possible entries (parser values) <, > BETWEEN
-            Dim lVal1 As Long = 0                                                                   'Hold value for less than (<) value,
+            Dim lMaxSize As Long = 0                                                                'Hold value for less than (<) value,
             'Use if val < max
-            Dim lVal2 As Long = 0
-            Dim lVal As Long = 0
-            Dim strVal As String
+            Dim lMinSize As Long = 0
+            Dim lSize As Long = 0
             ' Uppercasing lets "between" and "and" match. A space is then forced after each
             ' operator and keyword. Examples: "<2048" becomes "< 2048", and "between 100 and
             ' 5000" becomes "BETWEEN 100 AND 5000". A space is still needed before AND:
@@ -365,30 +364,25 @@ Public Class hashDigest
             strFilter = strFilter.Trim
             '--------------------------------------------------------------------------------------------------
             If strFilter.IndexOf(" ") = -1 Then                                                         'file size was identified
-                lVal = CLng(strFilter)                                                                  'Use if file size = value
-                strVal = lVal.ToString
-                Return strVal
+                lSize = CLng(strFilter)                                                                 'Use if file size = value
+                Return lSize.ToString
             End If
             Select Case strFilter.Substring(0, strFilter.IndexOf(" "))                                  'Set the min and/or max values 
                 'used in the filter assignment 
                 Case ">"
                     Try
-                        lVal2 = CLng(strFilter.Substring(strFilter.IndexOf(" ") + 1))               'Convert filter value to long
-                        strVal = "> " & lVal2.ToString
-                        Return strVal
+                        lMinSize = CLng(strFilter.Substring(strFilter.IndexOf(" ") + 1))            'Convert filter value to long
+                        Return "> " & lMinSize.ToString
                     Catch ex As Exception
-                        strVal = "Invalid File Size Filter Format."
-                        Return strVal
+                        Return "Invalid File Size Filter Format."
                     End Try
 
                 Case "<"
                     Try
-                        lVal1 = CLng(strFilter.Substring(strFilter.IndexOf(" ") + 1))                    'Convert filter value to long
-                        strVal = "< " & lVal1.ToString
-                        Return strVal
+                        lMaxSize = CLng(strFilter.Substring(strFilter.IndexOf(" ") + 1))                 'Convert filter value to long
+                        Return "< " & lMaxSize.ToString
                     Catch ex As Exception
-                        strVal = "Invalid File Size Filter Format."
-                        Return strVal
+                        Return "Invalid File Size Filter Format."
                     End Try
                 Case "BETWEEN"
                     Try
@@ -398,22 +392,18 @@ Public Class hashDigest
                         ' were typed. "BETWEEN 5000 AND 100" passes here, but GetFiles then
                         ' keeps no file, because no size is above 5000 and below 100.
                         sVals = fnGetFields(strFilter, " ", "", True)
-                        lVal2 = CLng(sVals(1))
-                        lVal1 = CLng(sVals(3))
-                        strVal = "BETWEEN " & lVal2.ToString & " AND " & lVal1.ToString
-                        Return strVal
+                        lMinSize = CLng(sVals(1))
+                        lMaxSize = CLng(sVals(3))
+                        Return "BETWEEN " & lMinSize.ToString & " AND " & lMaxSize.ToString
                     Catch ex As Exception
-                        strVal = "Invalid File Size Filter Format."
-                        Return strVal
+                        Return "Invalid File Size Filter Format."
                     End Try
                 Case Else
-                    strVal = "Invalid File Size Filter Format."
-                    Return strVal
+                    Return "Invalid File Size Filter Format."
             End Select
         Catch ex As Exception
             ' Any failure outside the inner Try blocks also yields the invalid-format text.
-            Dim strMsg As String = "Invalid File Size Filter Format."
-            Return strMsg
+            Return "Invalid File Size Filter Format."
         End Try
     End Function
     '*********************************************************************************************
@@ -651,11 +641,8 @@ Public Class hashDigest
         ' grid.
         Try
             Dim curFile As System.IO.FileInfo
-            Dim strPath As String = ""
-            Dim strName As String = ""
-            Dim intCount As Integer = 0                                                             'File processing counter
-            Dim intTemp1 As Integer = 1                                                             'start count
-            Dim intTemp2 As Integer = 0                                                             'end count
+            Dim intSelOption As Integer = 1                                                         'selection code, PROCESS_ALL or PROCESS_CHECKED
+            Dim intFileCount As Integer = 0                                                         'number of files to process
             Dim lv As ListViewItem
             Dim curPair As New clsFileNamePathPair("", "")
             Dim dtSTime As DateTime = Now
@@ -665,15 +652,15 @@ Public Class hashDigest
                 ' Any other index, such as -1 after Start Over, leaves the count at 0, so
                 ' nothing is processed. cmdTCalculate_Click sets the index to 0 or 1 before
                 ' calling.
-                Case 0 : intTemp1 = PROCESS_ALL : intTemp2 = lstFiles.Items.Count
-                Case 1 : intTemp1 = PROCESS_CHECKED : intTemp2 = lstFiles.CheckedItems.Count
+                Case 0 : intSelOption = PROCESS_ALL : intFileCount = lstFiles.Items.Count
+                Case 1 : intSelOption = PROCESS_CHECKED : intFileCount = lstFiles.CheckedItems.Count
             End Select
 
             lstResults.Items.Clear()
             With sbarProgress
                 .Value = 0
                 .Minimum = 0
-                .Maximum = intTemp2
+                .Maximum = intFileCount
                 .Style = ProgressBarStyle.Continuous
                 .Visible = True
             End With
@@ -683,10 +670,10 @@ Public Class hashDigest
             sbarFileCountLabel.Visible = True
             sbarFileCountValue.Visible = True
             '------------------------------------------------------------------------------------------------------------
-            For idx As Integer = 0 To intTemp2 - 1
+            For idx As Integer = 0 To intFileCount - 1
                 sbarProgress.Value = idx + 1
 
-                Select Case intTemp1
+                Select Case intSelOption
                     Case PROCESS_ALL
                         curPair = CType(lstFiles.Items(idx), clsFileNamePathPair)
                     Case PROCESS_CHECKED
@@ -959,15 +946,15 @@ Public Class hashDigest
     End Sub
     '*********************************************************************************************************************
     Private Sub mnuAbout_Click(sender As System.Object, e As System.EventArgs) Handles mnuAbout.Click
-        Dim a64 As Boolean
+        Dim bOS64 As Boolean
         Dim oAbout As fAbout
         sbarExMsg.Text = ""
-        a64 = System.Environment.Is64BitOperatingSystem
+        bOS64 = System.Environment.Is64BitOperatingSystem
         oAbout = New fAbout
         ' The serial number and key are read from the registry here, not from sSerialNumber
         ' and sLicenseKey.
-        oAbout.sSerial = "Serial Number: " & RegValueRead(prREG_LOCAL_MACHINE, sRegPath, "Serial Number", a64)
-        oAbout.sKey = "License Key: " & RegValueRead(prREG_LOCAL_MACHINE, sRegPath, "License Key", a64)
+        oAbout.sSerial = "Serial Number: " & RegValueRead(prREG_LOCAL_MACHINE, sRegPath, "Serial Number", bOS64)
+        oAbout.sKey = "License Key: " & RegValueRead(prREG_LOCAL_MACHINE, sRegPath, "License Key", bOS64)
         oAbout.sLevel = "License Level: " & oLicense.LicenseLevelLabel
         ' Days left is shown only for trial and ongoing demo licenses.
         If oLicense.LicenseType = clsCDWLicense.eLicenseLevel.TRIAL Or _
@@ -1261,7 +1248,7 @@ Public Class hashDigest
         End Try
     End Sub
     '*********************************************************************************************************************
-    Private Sub cmdSearch_Click(sender As System.Object, e As System.EventArgs) Handles cmdTSaveResults.Click, cmdSaveResults.Click
+    Private Sub cmdSaveResults_Click(sender As System.Object, e As System.EventArgs) Handles cmdTSaveResults.Click, cmdSaveResults.Click
         SaveResults()
     End Sub
     '*********************************************************************************************************************
@@ -1506,7 +1493,7 @@ Public Class hashDigest
         End Try
     End Sub
     '*********************************************************************************************************************
-    Private Sub cmdTStop_Click(sender As System.Object, e As System.EventArgs) Handles cmdTStopLoad.Click
+    Private Sub cmdTStopLoad_Click(sender As System.Object, e As System.EventArgs) Handles cmdTStopLoad.Click
         bCancel = True
     End Sub
     '*********************************************************************************************************************
@@ -1614,8 +1601,8 @@ Public Class hashDigest
                 End If
             End If
             Dim f As New Font(lstResults.Font.Name, lstResults.Font.Size, FontStyle.Bold)
-            Dim pSuffix As New Font("Seqoe UI", 8, FontStyle.Regular)
-            If pSuffix.Name = "Segoe" Then f = New Font("Seqoe", lstResults.Font.Size, FontStyle.Bold)
+            Dim pSuffix As New Font("Segoe UI", 8, FontStyle.Regular)
+            If pSuffix.Name = "Segoe" Then f = New Font("Segoe", lstResults.Font.Size, FontStyle.Bold)
             e.Graphics.DrawString(e.Header.Text, f, Brushes.LightSlateGray, e.Bounds, Format)
             f.Dispose()
             pSuffix.Dispose()
